@@ -66,12 +66,12 @@ Public Class Application
         Return Nothing
     End Function
 
-    ''' <summary>The element with this ID, which must be of one of the kinds given, if any are.</summary>
-    Private Function Find(id As String, ParamArray kinds() As String) As XmlElement
+    ''' <summary>The element with this ID, which must be of the kind given, if one is.</summary>
+    Private Function Find(id As String, Optional kind As String = "") As XmlElement
         Dim el = Lookup(id)
         If el Is Nothing Then Throw New COMException("No object with the ID " & id)
-        If kinds.Length > 0 AndAlso Array.IndexOf(kinds, el.LocalName) < 0 Then
-            Throw New COMException(id & " is a " & el.LocalName & ", not a " & String.Join(" or ", kinds))
+        If kind <> "" AndAlso el.LocalName <> kind Then
+            Throw New COMException(id & " is a " & el.LocalName & ", not a " & kind)
         End If
         Return el
     End Function
