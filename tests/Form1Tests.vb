@@ -41,6 +41,12 @@ Public Class Form1Tests
         Return Nothing
     End Function
 
+    ''' <summary>Loads every notebook (从程序内载入) and selects the node with this text.</summary>
+    Private Sub LoadAndSelect(text As String)
+        Click("Button2")
+        Tree.SelectedNode = Node(text)
+    End Sub
+
     Private Function Click(button As String, Optional answerWindow As Action(Of Form) = Nothing) As String
         Return Answer(Sub() CType(form.Controls(button), Button).PerformClick(), answerWindow)
     End Function
@@ -105,23 +111,20 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub Selecting_a_node_shows_its_ID()
-        Click("Button2")
-        Tree.SelectedNode = Node("节二")
+        LoadAndSelect("节二")
         Assert.Equal("{S2}", form.Controls("Label_booksid").Text)
     End Sub
 
     <Fact>
     Public Sub Gets_page_content()
-        Click("Button2")
-        Tree.SelectedNode = Node("页一")
+        LoadAndSelect("页一")
         Click("Button4")
         Assert.Contains("<one:T>留下的</one:T>", Box.Text)
     End Sub
 
     <Fact>
     Public Sub Creates_a_page()
-        Click("Button2")
-        Tree.SelectedNode = Node("节三")
+        LoadAndSelect("节三")
         Assert.Equal("创建成功", Click("Button5"))
         Click("Button2")
         Assert.Equal(1, Node("节三").Nodes.Count)
@@ -129,8 +132,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub Sets_page_content()
-        Click("Button2")
-        Tree.SelectedNode = Node("页二")
+        LoadAndSelect("页二")
         Click("Button4")
         Box.Text = Box.Text.Replace("旧的", "新的")
         Assert.Equal("修改成功", Click("Button6"))
@@ -141,8 +143,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub Deletes_a_page()
-        Click("Button2")
-        Tree.SelectedNode = Node("页三")
+        LoadAndSelect("页三")
         Assert.Equal("删除成功", Click("Button7"))
         Click("Button2")
         Assert.Null(Node("页三"))
@@ -150,8 +151,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub Deletes_an_object_in_a_page()
-        Click("Button2")
-        Tree.SelectedNode = Node("页一")
+        LoadAndSelect("页一")
         Assert.Equal("修改成功", Click("Button8"))
         Click("Button4")
         Assert.DoesNotContain("要删的", Box.Text)
@@ -184,8 +184,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub OneNote_errors_are_shown()
-        Click("Button2")
-        Tree.SelectedNode = Node("页一")
+        LoadAndSelect("页一")
         Assert.Equal("创建失败:{P1} is a Page, not a Section", Click("Button5"))
         Tree.SelectedNode = Node("节一")
         Assert.Equal("{S1} is a Section, not a Page", Click("Button4"))
