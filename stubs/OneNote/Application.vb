@@ -60,8 +60,9 @@ Public Class Application
     End Property
 
     Private Function Lookup(id As String) As XmlElement
+        If id = "" Then Return Nothing
         For Each el As XmlElement In store.GetElementsByTagName("*")
-            If id <> "" AndAlso el.GetAttribute("ID") = id Then Return el
+            If el.GetAttribute("ID") = id Then Return el
         Next
         Return Nothing
     End Function
@@ -111,10 +112,10 @@ Public Class Application
     Public Sub CreateNewPage(sectionId As String, ByRef pageId As String, Optional style As NewPageStyle = NewPageStyle.npsDefault)
         Dim section = Find(sectionId, "Section")
         Dim page = store.CreateElement("one", "Page", ns)
-        page.SetAttribute("ID", Guid.NewGuid().ToString("B").ToUpper())
+        pageId = Guid.NewGuid().ToString("B").ToUpper()
+        page.SetAttribute("ID", pageId)
         page.SetAttribute("name", "Untitled page")
         section.AppendChild(page)
-        pageId = page.GetAttribute("ID")
     End Sub
 
     Public Sub DeleteHierarchy(objectId As String, Optional expectedLastModified As Date = Nothing, Optional permanently As Boolean = False)
