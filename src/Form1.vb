@@ -185,11 +185,11 @@ Public Class Form1
         f.Title = "ddd"
         '第一个HierarchyElement可选项为HierarchyElement.hePages，则弹窗只能选择页面，否则只能选择笔记本
         f.AddButton("测试", OneNote.HierarchyElement.hePages, OneNote.HierarchyElement.heNotebooks, True)
-        Dim call_back As New eee
+        Dim call_back As New QuickFilingCallback
         ' The user's choice is reported through OnDialogClosed on the callback.
         f.Run(call_back)
     End Sub
-    Public Class eee
+    Public Class QuickFilingCallback
         Implements OneNote.IQuickFilingDialogCallback
         Sub OnDialogClosed(dialog As OneNote.IQuickFilingDialog) Implements OneNote.IQuickFilingDialogCallback.OnDialogClosed
             MsgBox(dialog.SelectedItem)
