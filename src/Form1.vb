@@ -19,19 +19,16 @@ Public Class Form1
             appObject.GetHierarchy(w.CurrentNotebookId, OneNote.HierarchyScope.hsPages, xmlHierarchy, OneNote.XMLSchema.xs2013)
             ls_xml.LoadXml(xmlHierarchy)
             RichTextBox1.Text = xmlHierarchy
-            Dim _name As String = ls_xml.DocumentElement.Attributes("name").Value
-            Dim _id As String = ls_xml.DocumentElement.Attributes("ID").Value
 
             Dim tmp_node As New TreeNode
-            tmp_node.Text = _name
-            tmp_node.ToolTipText = _id
+            tmp_node.Text = ls_xml.DocumentElement.Attributes("name").Value
+            tmp_node.ToolTipText = ls_xml.DocumentElement.Attributes("ID").Value
             TreeView1.Nodes.Add(tmp_node)
             addtreenode(ls_xml.DocumentElement, tmp_node)
         Next
     End Sub
     Public Sub addtreenode(ByVal el As XmlElement, ByVal el_node As TreeNode)
-        Dim get_nodes = el.ChildNodes
-        For Each ele As XmlElement In get_nodes
+        For Each ele As XmlElement In el.ChildNodes
             Dim n As New TreeNode
             ' A child without a name or ID attribute throws here. The catch then skips that
             ' element and everything below it.
@@ -135,12 +132,10 @@ Public Class Form1
             appObject.GetHierarchy(xmlHierarchy, OneNote.HierarchyScope.hsPages, xmlHierarchy, OneNote.XMLSchema.xs2013)
             ls_xml.LoadXml(xmlHierarchy)
             RichTextBox1.Text = xmlHierarchy
-            Dim _name As String = ls_xml.DocumentElement.Attributes("name").Value
-            Dim _id As String = ls_xml.DocumentElement.Attributes("ID").Value
 
             Dim tmp_node As New TreeNode
-            tmp_node.Text = _name
-            tmp_node.ToolTipText = _id
+            tmp_node.Text = ls_xml.DocumentElement.Attributes("name").Value
+            tmp_node.ToolTipText = ls_xml.DocumentElement.Attributes("ID").Value
             TreeView1.Nodes.Add(tmp_node)
             addtreenode(ls_xml.DocumentElement, tmp_node)
 
