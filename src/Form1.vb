@@ -61,7 +61,7 @@ Public Class Form1
     Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
 
         If String.IsNullOrEmpty(Label_booksid.Text) Then
-            MsgBox("页ID不能为空", 0, "")
+            MsgBox("页ID不能为空", MsgBoxStyle.OkOnly, "")
             Exit Sub
         End If
         Try
@@ -70,7 +70,7 @@ Public Class Form1
             ' The selected ID is the section the new page is added to. The new page's ID comes
             ' back in _newpageid.
             appObject.CreateNewPage(Label_booksid.Text, _newpageid, OneNote.NewPageStyle.npsDefault)
-            MsgBox("创建成功", 0, "")
+            MsgBox("创建成功", MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
             MsgBox("创建失败:" & ex.Message)
         End Try
@@ -78,7 +78,7 @@ Public Class Form1
 
     Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
         If String.IsNullOrEmpty(Label_booksid.Text) Then
-            MsgBox("页ID不能为空", 0, "")
+            MsgBox("页ID不能为空", MsgBoxStyle.OkOnly, "")
             Exit Sub
         End If
         Try
@@ -107,13 +107,13 @@ Public Class Form1
 
     Private Sub Button6_Click(sender As System.Object, e As System.EventArgs) Handles Button6.Click
         If String.IsNullOrEmpty(RichTextBox1.Text) Then
-            MsgBox("要修改的内容不能为空,请先进行获取", 0, "")
+            MsgBox("要修改的内容不能为空,请先进行获取", MsgBoxStyle.OkOnly, "")
             Exit Sub
         End If
         Try
             Dim appObject As New OneNote.Application
             appObject.UpdatePageContent(RichTextBox1.Text, #1/1/1900#, OneNote.XMLSchema.xs2013, False)
-            MsgBox("修改成功", 0, "")
+            MsgBox("修改成功", MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -144,14 +144,14 @@ Public Class Form1
 
     Private Sub Button7_Click(sender As System.Object, e As System.EventArgs) Handles Button7.Click
         If String.IsNullOrEmpty(Label_booksid.Text) Then
-            MsgBox("页ID不能为空", 0, "")
+            MsgBox("页ID不能为空", MsgBoxStyle.OkOnly, "")
             Exit Sub
         End If
         Try
             Dim appObject As New OneNote.Application
             '删除页
             appObject.DeleteHierarchy(Label_booksid.Text, #1/1/1900#, False)
-            MsgBox("删除成功", 0, "")
+            MsgBox("删除成功", MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -159,7 +159,7 @@ Public Class Form1
 
     Private Sub Button8_Click(sender As System.Object, e As System.EventArgs) Handles Button8.Click
         If String.IsNullOrEmpty(Label_booksid.Text) Then
-            MsgBox("页ID不能为空", 0, "")
+            MsgBox("页ID不能为空", MsgBoxStyle.OkOnly, "")
             Exit Sub
         End If
         '在页面内必须指定页内对象ID，如下。{96BC908B-333B-4CBC-8C3B-6281BDE226CF}{15}{B0}
@@ -167,7 +167,7 @@ Public Class Form1
         Try
             Dim appObject As New OneNote.Application
             appObject.DeletePageContent(Label_booksid.Text, "{96BC908B-333B-4CBC-8C3B-6281BDE226CF}{15}{B0}", #1/1/1900#, False)
-            MsgBox("修改成功", 0, "")
+            MsgBox("修改成功", MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
